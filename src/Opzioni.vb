@@ -258,6 +258,9 @@ Public Class Opzioni
                 FormOrigine.FormControlli.UpdateAnteprime()
             End If
         End If
+        If sender Is VerificareAggiornamenti Then
+            My.Settings.OpzioniVerificaAggiornamenti = VerificareAggiornamenti.Checked
+        End If
         My.Settings.Save()
 
     End Sub
