@@ -130,10 +130,10 @@ Public Class Lavori
         CollectionAssert.AreEqual(IO.File.ReadAllBytes(servito), IO.File.ReadAllBytes(IO.Path.Combine(IO.Path.GetTempPath(), "GarreFenSetup.exe")))
 
         Using messaggi As New Messaggi
-            ' The saved setup is started next; a Windows setup cannot start on this machine.
-            Assert.Throws(Of ComponentModel.Win32Exception)(Sub() finestra.BInstalla.PerformClick())
+            finestra.BInstalla.PerformClick()
             StringAssert.StartsWith("Verrà eseguito adesso l'aggiornamento.", messaggi.Testi.Single())
         End Using
+        Assert.IsTrue(finestra.IsDisposed, "the setup started and the window closed")
     End Sub
 
     <Test> Public Sub Lavoro09_Informazioni_NomeVersioneESiRiapreDopoLaChiusura()

@@ -3,7 +3,7 @@
 ' port, and the gadget reaches it through the http_proxy environment variable.
 '   StandInServer PORT NEWEST_VERSION      e.g.  StandInServer 8088 1.1
 ' The sites come from siti.txt (name, address, category, one per line, tab-separated); the release
-' notes and the setup are the files note.txt and GarreFenSetup.exe beside it.
+' notes and the setup are the files note.txt and GarreFenSetup.exe (stubs/setup) beside it.
 Imports System.Collections.Specialized
 Imports System.IO
 Imports System.Net
