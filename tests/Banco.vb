@@ -84,11 +84,14 @@ Public MustInherit Class Banco
         Return DirectCast(Campo(controlli, "ComputerEConnesso"), List(Of Boolean))(0)
     End Function
 
-    ''' <summary>Runs the forms' messages until the condition holds; fails after 20 s.</summary>
+    ''' <summary>
+    ''' Runs the forms' messages until the condition holds; fails after 45 s, more than one round of
+    ''' the connection check (30 s).
+    ''' </summary>
     Protected Shared Sub Attendi(ByVal condizione As Func(Of Boolean))
-        Dim limite As Date = Now.AddSeconds(20)
+        Dim limite As Date = Now.AddSeconds(45)
         While Not condizione()
-            If Now > limite Then Assert.Fail("condition not met in 20 s")
+            If Now > limite Then Assert.Fail("condition not met in 45 s")
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         End While
