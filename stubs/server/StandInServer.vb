@@ -35,8 +35,8 @@ Public Module StandInServer
             Dim context As HttpListenerContext
             Try
                 context = listener.GetContext()
-            Catch ex As Exception When TypeOf ex Is HttpListenerException OrElse TypeOf ex Is ObjectDisposedException OrElse TypeOf ex Is InvalidOperationException
-                Return ' stopped
+            Catch ex As Exception
+                Return ' the listener was stopped
             End Try
             Threading.ThreadPool.QueueUserWorkItem(Sub() Answer(context, newest))
         End While
