@@ -27,14 +27,19 @@ Public Class Download
         Dim totale As Double = Double.Parse(e.TotalBytesToReceive.ToString)
         Dim percentage As Double = ricevuti / totale * 100
 
-        'Visualizzo la progress bar
-        Progress.Value = Integer.Parse(Math.Truncate(percentage).ToString)
+        'Visualizzo la progress bar (solo se il server ha indicato la dimensione del file)
+        If totale > 0 Then Progress.Value = Integer.Parse(Math.Truncate(percentage).ToString)
 
     End Sub
 
     'Evento fine scaricamento
     Private Sub client_DownloadFileCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
 
+        'Se lo scaricamento non è riuscito lo segnalo e lascio il pulsante 'scarica' per riprovare
+        If e.Error IsNot Nothing Or e.Cancelled Then
+            LScaricamento.Text = "Scaricamento non riuscito. Clicca su 'Scarica adesso' per riprovare"
+            Exit Sub
+        End If
         'Cambio il messaggio
         LScaricamento.Text = "Scaricamento Completato. Clicca su 'Installa adesso' per iniziare l'aggiornamento"
         'Nascondo il Pulsante 'scarica'
@@ -49,7 +54,11 @@ Public Class Download
 
         'Scarico le note di rilascio e le scrivo
         Dim client As New System.Net.WebClient
-        Note.Text = client.DownloadString("http://www.gadget-updates.example/gadget/note.txt")
+        Try
+            Note.Text = client.DownloadString("http://www.gadget-updates.example/gadget/note.txt")
+        Catch
+            Note.Text = "Non è stato possibile scaricare le note di rilascio."
+        End Try
         'Tolgo la selezione
         Note.Select(0, 0)
         'Tolgo il focus

@@ -103,7 +103,7 @@ Public Class Form2
             If My.Settings.OpzioniAnteprime = 2 Then
                 ApriPagina("http://www.zalrovia.example/gadget/gadget_query.aspx?numero=" & numero_array(My.Settings.OpzioniAnteprimeMostra) & "&velocita=" & My.Settings.OpzioniAnteprimeVelocita & "&t=" & Now.ToLongTimeString & "&c=" & ValoreComp & "&versione=" & AttualeVersione)
             ElseIf My.Settings.OpzioniAnteprime = 1 Then
-                ApriPagina("http://www.zalrovia.example/gadget/gadget_query.aspx?numero=" & numero_array(My.Settings.OpzioniAnteprimeMostra) & "&velocita=" & My.Settings.OpzioniAnteprimeVelocita & "&ricerca=" & My.Settings.TestoRicerca & "&t=" & Now.ToLongTimeString & "&c=" & ValoreComp & "&versione=" & AttualeVersione)
+                ApriPagina("http://www.zalrovia.example/gadget/gadget_query.aspx?numero=" & numero_array(My.Settings.OpzioniAnteprimeMostra) & "&velocita=" & My.Settings.OpzioniAnteprimeVelocita & "&ricerca=" & Uri.EscapeDataString(My.Settings.TestoRicerca) & "&t=" & Now.ToLongTimeString & "&c=" & ValoreComp & "&versione=" & AttualeVersione)
             ElseIf My.Settings.OpzioniAnteprime = 0 Then
                 ' OpzioniSubClassifiche indexes the 28 entries filled in Form2_Load, so it must be
                 ' 0-27.
@@ -375,9 +375,9 @@ Public Class Form2
     Public Sub ControllaSeComputerEConnesso()
         While True
             Dim connessogiamandato As Boolean = False
+            Dim HttpWResp As System.Net.HttpWebResponse = Nothing
             Try
                 Dim HttpWReq As System.Net.WebRequest
-                Dim HttpWResp As System.Net.HttpWebResponse
                 Dim encode As System.Text.Encoding
                 Dim readStream As System.IO.StreamReader
                 Dim risultato As String
@@ -404,6 +404,7 @@ Public Class Form2
                 End SyncLock
             Catch
                 'NON E' CONNESSO
+                If HttpWResp IsNot Nothing Then HttpWResp.Close()
                 SyncLock ComputerEConnesso
                     ComputerEConnesso(0) = False
                 End SyncLock

@@ -266,6 +266,9 @@ Public Class Opzioni
     End Sub
 
     Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
-        System.Diagnostics.Process.Start(" http://www.facebook.com/home.php?#/pages/ZalroVia/100000000000?ref=ts")
+        Try
+            System.Diagnostics.Process.Start(" http://www.facebook.com/home.php?#/pages/ZalroVia/100000000000?ref=ts")
+        Catch
+        End Try
     End Sub
 End Class

@@ -98,6 +98,10 @@ Public Class Lavori
         Dim disegnata As Bitmap = DirectCast(Campo(gadget, "bitmap"), Bitmap)
         Assert.AreEqual(HBS.HSBColor.ShiftHue(Programma.Resources.gadget.GetPixel(0, 0), 168).ToArgb(), disegnata.GetPixel(0, 0).ToArgb())
 
+        ' The fan-page picture, with no browser here to open its page, leaves the options open.
+        Chiama(op.PictureBox2, GetType(Control), "OnClick", EventArgs.Empty)
+        Assert.IsTrue(op.Visible)
+
         op.Button2.PerformClick()
         Assert.IsFalse(op.Visible)
         Assert.IsFalse(op.IsDisposed)
@@ -119,6 +123,17 @@ Public Class Lavori
     End Sub
 
     <Test> Public Sub Lavoro08_Download_NoteScaricamentoConAvanzamentoPoiInstalla()
+        ' With no server, the window still opens, and the failed download is not shown as done.
+        Server.Proxy(Server.PortaChiusa)
+        Dim fallito As New Download
+        fallito.Show()
+        StringAssert.StartsWith("Non è stato possibile scaricare le note", fallito.Note.Text)
+        fallito.BScarica.PerformClick()
+        Attendi(Function() fallito.LScaricamento.Text <> "Scaricamento in corso...")
+        StringAssert.StartsWith("Scaricamento non riuscito.", fallito.LScaricamento.Text)
+        Assert.IsTrue(fallito.BScarica.Visible, "'Installa adesso' stays hidden")
+        Server.Proxy(Server.PortaAggiornato)
+
         Dim finestra As New Download
         finestra.Show()
         StringAssert.StartsWith("Novità della versione:", finestra.Note.Text)
