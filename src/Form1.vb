@@ -6,7 +6,7 @@ Imports System.Drawing.Imaging
 
 Public Class Form1
 
-    Dim opacacita As Integer ' uso per il fade in 
+    Dim opacita As Integer ' uso per il fade in 
     Private bitmap As Bitmap
     Private bitmapOriginale As Bitmap
     Public FormControlli As Form2 ' Form2 è la form che contiene i controlli grafici
@@ -87,7 +87,7 @@ Public Class Form1
 
         Dim bmOriginal As Bitmap = bitmapOriginale ' immagine sorgente
         Dim i As Integer, j As Integer
-        Dim mypos As Color
+        Dim colorePixel As Color
         Dim grDest As Graphics = Graphics.FromImage(bitmapOriginale)
         Dim nuovoColore As Drawing.Color
 
@@ -99,16 +99,16 @@ Public Class Form1
                 If OriginaleScansionata = True Then
                     'ellimina la necessita di scansionare i pixel se sono gia stati scansionati
                     'fa guadagnare tempo di cpu 
-                    mypos = Originale(i, j)
+                    colorePixel = Originale(i, j)
                 Else
                     '*** esegue la scansione di tutti i pixel solo una volta 
-                    mypos = bmOriginal.GetPixel(i, j)
-                    Originale(i, j) = mypos
+                    colorePixel = bmOriginal.GetPixel(i, j)
+                    Originale(i, j) = colorePixel
                 End If
 
                 'shifta il colore dei pixen non trasparenti
-                If mypos.A > 0 Then
-                    nuovoColore = HBS.HSBColor.ShiftHue(mypos, val)
+                If colorePixel.A > 0 Then
+                    nuovoColore = HBS.HSBColor.ShiftHue(colorePixel, val)
                     bmOriginal.SetPixel(i, j, nuovoColore)
                     ' coloreTrasparenza follows the shifted colour of pixel (100, 100). If that
                     ' pixel is transparent, it keeps its previous value, which starts as Black.
@@ -234,15 +234,15 @@ Public Class Form1
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' With Interval 50 and steps of 30, opacity runs 30, 60 … 240, then 270 clamps to 255.
         ' That is 9 ticks, about 450 ms.
-        opacacita += 30
-        If (opacacita > 255) Then opacacita = 255
+        opacita += 30
+        If (opacita > 255) Then opacita = 255
 
-        If (opacacita = 255) Then
+        If (opacita = 255) Then
             Timer1.Enabled = False
         End If
 
         ' Called by our timer.
-        SetBitmap(bitmap, CByte(opacacita))
+        SetBitmap(bitmap, CByte(opacita))
     End Sub
 
     'gestione dello spostamento con mouse con il drag 'n' drop sulla form 

@@ -292,11 +292,11 @@ Public Class Form2
     ''' <summary>
     ''' End stops the process at once, without raising the forms' closing events.
     ''' </summary>
-    Private Sub ChiudiIlProgrammaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChiudiItem.Click
+    Private Sub ChiudiItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChiudiItem.Click
         End
     End Sub
 
-    Private Sub OpzioniToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpzioniItem.Click
+    Private Sub OpzioniItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpzioniItem.Click
         CliccatoOpzioni_Click()
     End Sub
 

@@ -200,11 +200,10 @@ Public Class Opzioni
     End Sub
 
     ''' <summary>
-    ''' Wired to KeyUp despite the name, so the text is saved on every key released. Turning the
-    ''' timer off and on restarts its 900 ms countdown. Previews are refreshed only after typing
-    ''' pauses, and never for empty text.
+    ''' The text is saved on every key released. Turning the timer off and on restarts its 900 ms
+    ''' countdown. Previews are refreshed only after typing pauses, and never for empty text.
     ''' </summary>
-    Private Sub TextRicerca_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextRicerca.KeyUp
+    Private Sub TextRicerca_KeyUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextRicerca.KeyUp
         My.Settings.TestoRicerca = TextRicerca.Text
         My.Settings.Save()
         If Not TextRicerca.Text = "" Then

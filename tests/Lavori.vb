@@ -9,7 +9,7 @@ Public Class Lavori
         Dim gadget As Form1 = AvviaGadget()
         Dim controlli As Form2 = gadget.FormControlli
         Attendi(Function() Not gadget.Timer1.Enabled)
-        Assert.AreEqual(255, Campo(gadget, "opacacita"))
+        Assert.AreEqual(255, Campo(gadget, "opacita"))
         Dim disegnata As Bitmap = DirectCast(Campo(gadget, "bitmap"), Bitmap)
         Assert.AreEqual(HBS.HSBColor.ShiftHue(Programma.Resources.gadget.GetPixel(0, 0), 40).ToArgb(), disegnata.GetPixel(0, 0).ToArgb())
         Assert.AreEqual({Screen.PrimaryScreen.WorkingArea.Width - 300, 300}, {Programma.Settings.PositionX, Programma.Settings.PositionY})
