@@ -23,12 +23,12 @@ Public Class Download
     Private Sub client_DownloadProgressChanged(ByVal sender As System.Object, ByVal e As System.Net.DownloadProgressChangedEventArgs)
 
         'Calcolo la percentuale
-        Dim ricevuti As Double = Double.Parse(e.BytesReceived.ToString)
-        Dim totale As Double = Double.Parse(e.TotalBytesToReceive.ToString)
+        Dim ricevuti As Double = e.BytesReceived
+        Dim totale As Double = e.TotalBytesToReceive
         Dim percentage As Double = ricevuti / totale * 100
 
         'Visualizzo la progress bar (solo se il server ha indicato la dimensione del file)
-        If totale > 0 Then Progress.Value = Integer.Parse(Math.Truncate(percentage).ToString)
+        If totale > 0 Then Progress.Value = CInt(Math.Truncate(percentage))
 
     End Sub
 

@@ -78,7 +78,7 @@ Public Class Form1
             Dim cp As CreateParams = MyBase.CreateParams
             ' UpdateLayeredWindow only works on a window created with WS_EX_LAYERED, so every
             ' SetBitmap call depends on this style.
-            cp.ExStyle = cp.ExStyle Or CInt(Win32.WS_EX_LAYERED)
+            cp.ExStyle = cp.ExStyle Or Win32.WS_EX_LAYERED
             Return cp
         End Get
     End Property

@@ -30,8 +30,7 @@ Public Class Form2
         If ComputerEConnesso(0) = True Then
             Dim client As New Net.WebClient
             Try
-                Dim ligne As String
-                ligne = client.DownloadString("http://www.zalrovia.example/gadget/gadget_window.aspx?c=" & ValoreComp)
+                client.DownloadString("http://www.zalrovia.example/gadget/gadget_window.aspx?c=" & ValoreComp)
             Catch
             End Try
             Trace.WriteLine("http://www.zalrovia.example/gadget/gadget_window.aspx?c=" & ValoreComp)
@@ -188,8 +187,8 @@ Public Class Form2
         Win32.CoInternetSetFeatureEnabled(21, 2, True)
         Trace.WriteLine("QUI")
         UpdateAnteprime()
-        Me.Left() = FormOrigine.Left() + FormOrigine.DISTANZA_x
-        Me.Top() = FormOrigine.Top() + FormOrigine.DISTANZA_Y
+        Me.Left = FormOrigine.Left + FormOrigine.DISTANZA_x
+        Me.Top = FormOrigine.Top + FormOrigine.DISTANZA_Y
         op.Inizializzato()
     End Sub
     ''' <summary>
@@ -221,7 +220,7 @@ Public Class Form2
         ElseIf InStr(1, e.Url.AbsolutePath, "gadget") Then
             ' The designer places the browser at top 524, below the 150-high client area. Moving
             ' it to 32 is what makes it visible.
-            WebBrowser1.Top() = 32
+            WebBrowser1.Top = 32
             Timer1.Enabled = True
         End If
     End Sub
