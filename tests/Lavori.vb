@@ -4,7 +4,7 @@ Imports System.Text.RegularExpressions
 Public Class Lavori
     Inherits Banco
 
-    <Test> Public Sub Lavoro01_Avvio_TintaSalvataPrimaPosizioneDissolvenzaEFinestreAgganciate()
+    <Test> Public Sub Avvio_TintaSalvataPrimaPosizioneDissolvenzaEFinestreAgganciate()
         Programma.Settings.Hue = 40
         Dim gadget As Form1 = AvviaGadget()
         Dim controlli As Form2 = gadget.FormControlli
@@ -23,7 +23,7 @@ Public Class Lavori
         Assert.AreEqual(New Point(120, 300), AvviaGadget().Location)
     End Sub
 
-    <Test> Public Sub Lavoro02_Connessione_FuoriLineaMostraInConnessioneFinchéIlServerRisponde()
+    <Test> Public Sub Connessione_FuoriLineaMostraInConnessioneFinchéIlServerRisponde()
         Server.Proxy(Server.PortaChiusa)
         Dim controlli As Form2 = AvviaGadget().FormControlli
         Attendi(Function() controlli.TimerRicontrollaConnessione.Enabled)
@@ -40,7 +40,7 @@ Public Class Lavori
         Assert.AreEqual("Caricamento in corso..", controlli.sopra.LabelAttesa.Text)
     End Sub
 
-    <Test> Public Sub Lavoro03_Anteprime_DopoTreSecondiEDalMenuPoiLaPaginaGadgetSiMostra()
+    <Test> Public Sub Anteprime_DopoTreSecondiEDalMenuPoiLaPaginaGadgetSiMostra()
         Dim controlli As Form2 = AvviaGadgetInLinea().FormControlli
         Assert.AreEqual(600000, controlli.TimerAggiornamentoAnteprime.Interval)
         Dim prima As Integer = Motore.Indirizzi.Count
@@ -57,7 +57,7 @@ Public Class Lavori
         Assert.AreEqual(0, controlli.sopra.Opacity)
     End Sub
 
-    <Test> Public Sub Lavoro04_LinkDettagli_AnnullatoDentroApertoFuoriEClickRiportato()
+    <Test> Public Sub LinkDettagli_AnnullatoDentroApertoFuoriEClickRiportato()
         Dim controlli As Form2 = AvviaGadgetInLinea().FormControlli
         Dim dettagli As New WebBrowserNavigatingEventArgs(New Uri("http://www.zalrovia.example/dettagli.aspx?id=3"), "")
         Dim ricevuti As String = ClickRicevuti(Sub() Chiama(controlli, GetType(Form2), "WebBrowser1_Navigating", controlli.WebBrowser1, dettagli))
@@ -69,7 +69,7 @@ Public Class Lavori
         Assert.IsFalse(altra.Cancel)
     End Sub
 
-    <Test> Public Sub Lavoro05_BottoniDelGadget_ApronoLaPaginaERiportanoIlClick()
+    <Test> Public Sub BottoniDelGadget_ApronoLaPaginaERiportanoIlClick()
         Dim gadget As Form1 = AvviaGadgetInLinea()
         Dim ricevuti As String = ClickRicevuti(
             Sub()
@@ -81,7 +81,7 @@ Public Class Lavori
         Assert.AreEqual(3, Regex.Matches(ricevuti, "click: c=" & gadget.FormControlli.OttieniComp()).Count)
     End Sub
 
-    <Test> Public Sub Lavoro06_Opzioni_ValoriSalvatiColoreCheRitingeEOkCheNasconde()
+    <Test> Public Sub Opzioni_ValoriSalvatiColoreCheRitingeEOkCheNasconde()
         Programma.Settings.Hue = 51
         Programma.Settings.OpzioniClassifiche = 4
         Dim gadget As Form1 = AvviaGadget()
@@ -107,7 +107,7 @@ Public Class Lavori
         Assert.IsFalse(op.IsDisposed)
     End Sub
 
-    <Test> Public Sub Lavoro07_ControlloManuale_AggiornatoNuovaVersioneEServerAssente()
+    <Test> Public Sub ControlloManuale_AggiornatoNuovaVersioneEServerAssente()
         Dim controlli As Form2 = AvviaGadgetInLinea().FormControlli
         Using messaggi As New Messaggi
             controlli.MenuItem3.PerformClick()
@@ -122,7 +122,7 @@ Public Class Lavori
         End Using
     End Sub
 
-    <Test> Public Sub Lavoro08_Download_NoteScaricamentoConAvanzamentoPoiInstalla()
+    <Test> Public Sub Download_NoteScaricamentoConAvanzamentoPoiInstalla()
         ' With no server, the window still opens, and the failed download is not shown as done.
         Server.Proxy(Server.PortaChiusa)
         Dim fallito As New Download
@@ -151,7 +151,7 @@ Public Class Lavori
         Assert.IsTrue(finestra.IsDisposed, "the setup started and the window closed")
     End Sub
 
-    <Test> Public Sub Lavoro09_Informazioni_NomeVersioneESiRiapreDopoLaChiusura()
+    <Test> Public Sub Informazioni_NomeVersioneESiRiapreDopoLaChiusura()
         Dim controlli As Form2 = AvviaGadget().FormControlli
         Dim informazioni As AboutBox = DirectCast(Campo(controlli, "FormAboutBox"), AboutBox)
         controlli.MenuItem4.PerformClick()
@@ -163,7 +163,7 @@ Public Class Lavori
         Assert.IsTrue(informazioni.Visible)
     End Sub
 
-    <Test> Public Sub Lavoro10_Trascinamento_MuoveLeTreFinestreESalva_IlDestroApreIlMenuConLeIcone()
+    <Test> Public Sub Trascinamento_MuoveLeTreFinestreESalva_IlDestroApreIlMenuConLeIcone()
         Dim gadget As Form1 = AvviaGadget()
         Dim controlli As Form2 = gadget.FormControlli
         Attendi(Function() controlli.sopra.Location = gadget.Location + New Size(50, 70))
@@ -200,14 +200,14 @@ Public Class Lavori
         attesa.Start()
     End Sub
 
-    <Test> Public Sub Lavoro11_Chiudi_TerminaIlProgramma()
+    <Test> Public Sub Chiudi_TerminaIlProgramma()
         Using programma As Process = Process.Start(New ProcessStartInfo("mono", """" & GetType(Chiusura).Assembly.Location & """") With {.UseShellExecute = False})
             Assert.IsTrue(programma.WaitForExit(60000), "still running after 60 s")
             Assert.AreEqual(0, programma.ExitCode)
         End Using
     End Sub
 
-    <Test> Public Sub Lavoro12_RipresaDopoLaSospensione_PosizioneSalvataEControlliRiallineati()
+    <Test> Public Sub RipresaDopoLaSospensione_PosizioneSalvataEControlliRiallineati()
         Dim gadget As Form1 = AvviaGadget()
         Programma.Settings.PositionX = 200
         Programma.Settings.PositionY = 150
