@@ -1,5 +1,3 @@
-Imports HBS = GarreFen.HBS
-
 ''' <summary>The rules that the jobs rest on, and their branches and error paths.</summary>
 Public Class Regole
     Inherits Banco
